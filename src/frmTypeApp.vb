@@ -131,7 +131,9 @@ Public Class frmTypeApp
             End If
         ElseIf e.Alt And e.KeyCode = Keys.Space Then
             pbIco.Focus()
-            cmsDefault.Show(Me, pbIco.Location + New Point(0, pbIco.Height + 1))
+            ' Opened once the Alt+Space character that follows this key is handled: under Mono an
+            ' open menu takes that character and fails on it.
+            BeginInvoke(New Action(Of Control, Point)(AddressOf cmsDefault.Show), Me, pbIco.Location + New Point(0, pbIco.Height + 1))
         ElseIf e.Alt And e.KeyCode = Keys.F4 Then
             Application.Exit()
         End If
