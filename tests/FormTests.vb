@@ -8,14 +8,13 @@ Public Class FormTests
     Private window As frmTypeApp
 
     ' Shows the window as the start does, with lastLoc as the last run saved it.
-    Private Function Start(ByVal lastLoc As Point, ByVal bounds As Rectangle) As frmTypeApp
+    Private Sub Start(ByVal lastLoc As Point, ByVal bounds As Rectangle)
         NorneRo.My.MySettings.Default.lastLoc = lastLoc
         window = New frmTypeApp()
         window.startBounds = bounds
         window.Show()
         Application.DoEvents()
-        Return window
-    End Function
+    End Sub
 
     ' Raises a control's event as a click, a key or the mouse would.
     Private Shared Sub Raise(ByVal target As Control, ByVal name As String, ByVal args As EventArgs)
