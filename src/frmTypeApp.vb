@@ -79,7 +79,7 @@ Public Class frmTypeApp
                                         lblTitle.MouseDown
         If Not dragMode Then
             dragMode = True
-            dragStart = e.Location
+            dragStart = PointToClient(CType(sender, Control).PointToScreen(e.Location))
             If dragIcon Then
                 ' Setting Clip to an empty rectangle lifts any clipping, so a drag that follows
                 ' the Move command frees the cursor again.
@@ -95,8 +95,8 @@ Public Class frmTypeApp
                                         trimTop.MouseMove, _
                                         trimLeftUpper.MouseMove, _
                                         lblTitle.MouseMove
-        ' dragStart is the grab point inside the control that was clicked, so that point stays
-        ' under the cursor while the window moves.
+        ' dragStart is the grab point in the window, whichever title control was clicked, so that
+        ' point stays under the cursor while the window moves.
         If dragMode Then Me.SetDesktopLocation(MousePosition.X - dragStart.X, MousePosition.Y - dragStart.Y)
     End Sub
 

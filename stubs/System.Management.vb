@@ -7,6 +7,7 @@ Imports System.IO
 Namespace Global.System.Management
 
     Public Class ManagementClass
+        Implements IDisposable
         Private ReadOnly className As String
 
         Public Sub New(ByVal className As String)
@@ -38,6 +39,10 @@ Namespace Global.System.Management
             Return found
         End Function
 
+        ' Holds nothing to release; the framework's class holds a WMI connection.
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
+
         ' Sorted, so that the instances come in the same order on every run.
         Private Shared Function Entries(ByVal folder As String) As String()
             If Not Directory.Exists(folder) Then Return New String() {}
@@ -67,9 +72,13 @@ Namespace Global.System.Management
     End Class
 
     Public Class ManagementObjectCollection
-        Implements IEnumerable
+        Implements IEnumerable, IDisposable
 
         Friend ReadOnly Items As New List(Of ManagementObject)
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Items.Clear()
+        End Sub
 
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
             Return Items.GetEnumerator()

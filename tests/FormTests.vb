@@ -90,12 +90,15 @@ Public Class FormTests
         Start(New Point(100, 100), Screen.PrimaryScreen.Bounds)
         Dim target As New Point(300, 200)
         For Each grip As Control In {window.panTitle, window.lblTitle, window.trimTop}
+            ' The grabbed point, in the window, stays under the cursor.
+            Assert.True(Eventually(Function() window.PointToScreen(Point.Empty) = window.Location))
+            Dim grab As Size = grip.PointToScreen(New Point(10, 5)) - window.Location
             Raise(grip, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 10, 5, 0))
             target += New Size(40, 30)
             Cursor.Position = target
             Raise(grip, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 0, 0, 0))
             Raise(grip, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
-            Assert.Equal(target - New Size(10, 5), window.Location)
+            Assert.Equal(target - grab, window.Location)
             Assert.Equal(window.Location, NorneRo.My.MySettings.Default.lastLoc)
         Next
     End Sub

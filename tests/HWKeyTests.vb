@@ -28,6 +28,7 @@ Public Class HWKeyTests
     Public Sub HashIsTwentyLettersAndWrapKeepsValuesInRange()
         Assert.Equal("", getHash(Nothing))
         Assert.Matches("^[A-Z]{20}$", getHash("/dev/vda.0x1af4.2"))
+        Assert.Matches("^[A-Z]{20}$", getHash("/dev/sda.Лаборатория.2"))
         Assert.Equal(75, CInt(wrapVal(200, &H41, &H5A)))
         Assert.Equal(66, CInt(wrapVal(16, &H41, &H5A)))
     End Sub

@@ -79,12 +79,14 @@ Public Module KeyCheck
             ' nothing is stored.
             Dim sotKey As RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey("Software", True)
             If sotKey.GetValue("MelroTor") Is Nothing Then
-                sotKey.CreateSubKey("MelroTor")
+                sotKey.CreateSubKey("MelroTor").Close()
             End If
             Dim twKey As RegistryKey = sotKey.OpenSubKey("MelroTor", True)
             If Not twKey Is Nothing Then
                 twKey.SetValue("UniqID", HWKey, RegistryValueKind.String)
+                twKey.Close()
             End If
+            sotKey.Close()
             Me.Close()
         End Sub
     End Class
@@ -92,6 +94,7 @@ Public Module KeyCheck
     Public Sub GenerateKey()
         Dim genLoc As New KeyCheckGen
         genLoc.ShowDialog()
+        genLoc.Dispose()
     End Sub
 
     ''' <summary>
@@ -118,6 +121,8 @@ Public Module KeyCheck
             ' False stops a missing value from throwing; any other failure here, such as a missing
             ' subkey, is ignored.
             MySotReg.DeleteValue("UniqID", False)
+            MySotReg.Close()
+            SotReg.Close()
         Catch ex As Exception
 
         End Try

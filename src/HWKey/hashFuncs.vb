@@ -10,9 +10,8 @@ Module HashFuncs
         Dim charEnum As System.CharEnumerator = InKey.GetEnumerator
         While charEnum.MoveNext
             Array.Resize(bKey, bKey.Length + 1)
-            ' Every character must have a code of 255 or less; CByte throws OverflowException
-            ' otherwise.
-            bKey(bKey.Length - 1) = CByte(AscW(charEnum.Current))
+            ' Only the low byte of each character's code is kept, so characters above 255 hash too.
+            bKey(bKey.Length - 1) = CByte(AscW(charEnum.Current) And &HFF)
         End While
 
         ' create a hash

@@ -36,6 +36,8 @@ Module KeyFuncs
             Dim Partitions As UInteger = Mo("Partitions")
             ConstKey += (getHash(DeviceID & "."c & Manufacturer & "."c & Partitions.ToString))
         Next
+        Moc.Dispose()
+        Mos.Dispose()
         Return ConstKey
     End Function
 
@@ -54,6 +56,8 @@ Module KeyFuncs
             Dim AdapterTypeID As UShort = Mo("AdapterTypeID")
             ConstKey += (getHash(DeviceID & "."c & MacAddress & "."c & AdapterTypeID.ToString))
         Next
+        Moc.Dispose()
+        Mos.Dispose()
         Return ConstKey
     End Function
 
@@ -77,6 +81,8 @@ Module KeyFuncs
             Next
             ConstKey += (getHash(BiosID & "."c & BioConst & "."c & chCount.ToString))
         Next
+        Moc.Dispose()
+        Mos.Dispose()
         Return ConstKey
 
     End Function
