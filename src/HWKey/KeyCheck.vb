@@ -45,14 +45,14 @@ Public Module KeyCheck
             Me.lblStatus.Text = "Waiting..."
             Me.lblStatus.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
             '
-            'KeyCheckT
+            'KeyCheckGen
             '
             Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
             Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
             Me.ClientSize = New System.Drawing.Size(274, 59)
             Me.Controls.Add(Me.lblStatus)
             Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
-            Me.Name = "KeyCheckT"
+            Me.Name = "KeyCheckGen"
             Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
             Me.Text = "KeyCheck"
             Me.ResumeLayout(False)
@@ -77,24 +77,24 @@ Public Module KeyCheck
             Dim HWKey As String = getHardwareKey()
             ' Opening HKLM for writing needs administrator rights; without them this throws and
             ' nothing is stored.
-            Dim sotKey As RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey("Software", True)
-            If sotKey.GetValue("MelroTor") Is Nothing Then
-                sotKey.CreateSubKey("MelroTor").Close()
+            Dim softwareKey As RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey("Software", True)
+            If softwareKey.GetValue("MelroTor") Is Nothing Then
+                softwareKey.CreateSubKey("MelroTor").Close()
             End If
-            Dim twKey As RegistryKey = sotKey.OpenSubKey("MelroTor", True)
-            If Not twKey Is Nothing Then
-                twKey.SetValue("UniqID", HWKey, RegistryValueKind.String)
-                twKey.Close()
+            Dim melroTorKey As RegistryKey = softwareKey.OpenSubKey("MelroTor", True)
+            If Not melroTorKey Is Nothing Then
+                melroTorKey.SetValue("UniqID", HWKey, RegistryValueKind.String)
+                melroTorKey.Close()
             End If
-            sotKey.Close()
+            softwareKey.Close()
             Me.Close()
         End Sub
     End Class
 
     Public Sub GenerateKey()
-        Dim genLoc As New KeyCheckGen
-        genLoc.ShowDialog()
-        genLoc.Dispose()
+        Dim keyGen As New KeyCheckGen
+        keyGen.ShowDialog()
+        keyGen.Dispose()
     End Sub
 
     ''' <summary>
@@ -110,19 +110,19 @@ Public Module KeyCheck
             'try creating the key
             GenerateKey()
             getKey = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\MelroTor", "UniqID", Nothing)
-            If getKey Is Nothing = True Then Throw New Exception("Error getting hardware key.")
+            If getKey Is Nothing Then Throw New Exception("Error getting hardware key.")
         End If
     End Function
 
     Public Sub resetKey()
         Try
-            Dim SotReg As Microsoft.Win32.RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE", True)
-            Dim MySotReg As Microsoft.Win32.RegistryKey = SotReg.OpenSubKey("MelroTor", True)
+            Dim SoftwareReg As Microsoft.Win32.RegistryKey = My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE", True)
+            Dim MelroTorReg As Microsoft.Win32.RegistryKey = SoftwareReg.OpenSubKey("MelroTor", True)
             ' False stops a missing value from throwing; any other failure here, such as a missing
             ' subkey, is ignored.
-            MySotReg.DeleteValue("UniqID", False)
-            MySotReg.Close()
-            SotReg.Close()
+            MelroTorReg.DeleteValue("UniqID", False)
+            MelroTorReg.Close()
+            SoftwareReg.Close()
         Catch ex As Exception
 
         End Try
