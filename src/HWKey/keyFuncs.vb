@@ -71,15 +71,15 @@ Module KeyFuncs
         Dim ConstKey As String = "B"
         For Each Mo In Moc
             Dim BiosID As String = Mo("SoftwareElementID")
-            Dim BioConst As String = Mo("Manufacturer")
-            Dim BiosC() As UInt16 = Mo("BiosCharacteristics")
-            Dim biCt As UInt16
+            Dim BiosManufacturer As String = Mo("Manufacturer")
+            Dim BiosCharacteristics() As UInt16 = Mo("BiosCharacteristics")
+            Dim characteristic As UInt16
             ' A ULong total keeps the sum of the UInt16 codes from overflowing.
-            Dim chCount As ULong
-            For Each biCt In BiosC
-                chCount += biCt
+            Dim characteristicsSum As ULong
+            For Each characteristic In BiosCharacteristics
+                characteristicsSum += characteristic
             Next
-            ConstKey += (getHash(BiosID & "."c & BioConst & "."c & chCount.ToString))
+            ConstKey += (getHash(BiosID & "."c & BiosManufacturer & "."c & characteristicsSum.ToString))
         Next
         Moc.Dispose()
         Mos.Dispose()
