@@ -15,11 +15,11 @@ Public Class frmTypeApp
 
         ' Only top-level controls and their direct children get the key handler, so deeper
         ' controls never reach it.
-        For Each controlname As Control In Me.Controls
-            AddHandler controlname.KeyDown, AddressOf Me.frmTypeApp_KeyDown
-            If controlname.Controls.Count > 0 Then
-                For Each control2 As Control In controlname.Controls
-                    AddHandler control2.KeyDown, AddressOf Me.frmTypeApp_KeyDown
+        For Each outerControl As Control In Me.Controls
+            AddHandler outerControl.KeyDown, AddressOf Me.frmTypeApp_KeyDown
+            If outerControl.Controls.Count > 0 Then
+                For Each innerControl As Control In outerControl.Controls
+                    AddHandler innerControl.KeyDown, AddressOf Me.frmTypeApp_KeyDown
                 Next
             End If
         Next
@@ -28,11 +28,9 @@ Public Class frmTypeApp
         WindowState = FormWindowState.Minimized
         WindowState = FormWindowState.Normal
 
-        Dim xy = New Point
-        Dim xyDefault As Point = New Point
-        xy = My.Settings.lastLoc
+        Dim xy As Point = My.Settings.lastLoc
         ' A saved location of (0,0) counts as never saved.
-        If xy = xyDefault Then
+        If xy = Point.Empty Then
             ' This centres the window, e.g. on a 1920x1080 screen a 792x566 window goes to (564,
             ' 257).
             xy = New Point(My.Computer.Screen.Bounds.Width * 0.5 - Me.Width * 0.5, My.Computer.Screen.Bounds.Height * 0.5 - Me.Height * 0.5)
